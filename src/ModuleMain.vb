@@ -17,13 +17,13 @@ Module ModuleMain
             ' Inclusive bound: loads 0.png to 38.png, 39 images, into both forms in the same order
             ' so tile indices match.
             For i = 0 To TilesCountLayer0
-                FormGame.ImageListLayer0.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Tilesets\" & Tileset & "\0\" & i & ".png"))
-                FormEdit.ImageListLayer0.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Tilesets\" & Tileset & "\0\" & i & ".png"))
+                FormGame.ImageListLayer0.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "/Tilesets/" & Tileset & "/0/" & i & ".png"))
+                FormEdit.ImageListLayer0.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "/Tilesets/" & Tileset & "/0/" & i & ".png"))
             Next
             ' Also inclusive: 0.png to 10.png, 11 images.
             For i = 0 To TilesCountLayer1
-                FormGame.ImageListLayer1.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Tilesets\" & Tileset & "\1\" & i & ".png"))
-                FormEdit.ImageListLayer1.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "\Tilesets\" & Tileset & "\1\" & i & ".png"))
+                FormGame.ImageListLayer1.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "/Tilesets/" & Tileset & "/1/" & i & ".png"))
+                FormEdit.ImageListLayer1.Images.Add(Image.FromFile(My.Application.Info.DirectoryPath & "/Tilesets/" & Tileset & "/1/" & i & ".png"))
             Next
             Return True
         Catch
