@@ -294,9 +294,9 @@ Public Class FormEdit
             EditLevelMoveLimit(ListBoxLevels.SelectedIndex - 1) = intTempMove
             EditCurLevel -= 1
             EditSaveCurLevel()
-            ListBoxLevels.Items.Insert(ListBoxLevels.SelectedIndex - 1, ListBoxLevels.SelectedItem)
-            ListBoxLevels.SelectedIndex -= 2
-            ListBoxLevels.Items.RemoveAt(ListBoxLevels.SelectedIndex + 2)
+            ListBoxLevels.Items(ListBoxLevels.SelectedIndex) = EditLevelTitle(ListBoxLevels.SelectedIndex)
+            ListBoxLevels.Items(ListBoxLevels.SelectedIndex - 1) = EditLevelTitle(ListBoxLevels.SelectedIndex - 1)
+            ListBoxLevels.SelectedIndex -= 1
             EditLevelsetSaved = False
         End If
     End Sub
@@ -340,9 +340,9 @@ Public Class FormEdit
             EditLevelMoveLimit(ListBoxLevels.SelectedIndex + 1) = intTempMove
             EditCurLevel += 1
             EditSaveCurLevel()
-            ListBoxLevels.Items.Insert(ListBoxLevels.SelectedIndex + 2, ListBoxLevels.SelectedItem)
-            ListBoxLevels.SelectedIndex += 2
-            ListBoxLevels.Items.RemoveAt(ListBoxLevels.SelectedIndex - 2)
+            ListBoxLevels.Items(ListBoxLevels.SelectedIndex) = EditLevelTitle(ListBoxLevels.SelectedIndex)
+            ListBoxLevels.Items(ListBoxLevels.SelectedIndex + 1) = EditLevelTitle(ListBoxLevels.SelectedIndex + 1)
+            ListBoxLevels.SelectedIndex += 1
             EditLevelsetSaved = False
         End If
     End Sub
