@@ -496,9 +496,12 @@ Module ModuleGame
             ' 10.
             GameScore = Int(GameCurLevel * 10 + GameCurTime * 5 + GameCurMove * 5)
             FormGameLevelCompleted.LabelScore.Text = GameScore
-            ' On the last level, the next-level button is relabelled Exit.
+            ' On the last level, the next-level button is relabelled Exit; on any other it reads
+            ' Next Level again.
             If GameCurLevel = GameLevelsetCountLevel Then
                 FormGameLevelCompleted.ButtonNextLevel.Text = "Exit"
+            Else
+                FormGameLevelCompleted.ButtonNextLevel.Text = "Next Level"
             End If
             Dim objGameCurLevelset As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(GameCurLevelset)
             ' Scores are keyed by the levelset file name without its folder, plus the level title.

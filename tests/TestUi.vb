@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' Runs every test body on one thread, which owns the program's default form instances, and
 ''' answers the dialogs that the program opens on it.
@@ -98,7 +96,14 @@ Friend Module TestUi
             Action = Answers.Dequeue()
             If Text IsNot Nothing Then Messages.Add(Shown)
         End If
-        Dialog.BeginInvoke(Sub() Action(Dialog))
+        Dialog.BeginInvoke(Sub()
+                               Try
+                                   Action(Dialog)
+                               Catch ex As Exception
+                                   Unexpected.Add(ex.Message)
+                                   Dialog.Close()
+                               End Try
+                           End Sub)
     End Sub
 
     ''' <summary>
