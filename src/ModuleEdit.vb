@@ -162,7 +162,7 @@ Module ModuleEdit
     ''' <summary>
     ''' Lists the level titles and shows level 1 from the view's top-left corner.
     ''' </summary>
-    Sub EditShowLevelset()
+    Private Sub EditShowLevelset()
         Dim EditCounter As Integer = 0
         FormEdit.ListBoxLevels.Items.Clear()
         For EditCounter = 0 To EditLevelsetCountLevel - 1
@@ -229,7 +229,7 @@ Module ModuleEdit
     ''' <summary>
     ''' One byte per character through Asc, the reverse of the Chr that the loaders use.
     ''' </summary>
-    Function EditStringBytes(ByVal EditText As String) As Byte()
+    Private Function EditStringBytes(ByVal EditText As String) As Byte()
         Dim EditBytes(Len(EditText) - 1) As Byte
         Dim EditCounter As Integer = 0
         For EditCounter = 1 To Len(EditText)

@@ -1,5 +1,3 @@
-Imports Remazed
-
 Public Class EditorTests
     ''' <summary>
     ''' Presses the mouse on the palette tile at Index, layer 0 then layer 1, 8 a row from (691, 370).

@@ -1,5 +1,3 @@
-Imports Remazed
-
 Public Class StartAndTilesetTests
     ' Job 1, behind the expiry check: the start's tileset fills both forms' image lists, and its
     ' buttons open the game or the editor.
