@@ -11,6 +11,7 @@ Friend Module TestUi
     ''' </summary>
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly Unexpected As New List(Of String)
+    Private Dispatched As Boolean = False
 
     ''' <summary>
     ''' The program's default form instances.
@@ -85,7 +86,7 @@ Friend Module TestUi
 
     Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
         Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If Dialog Is Nothing Then Exit Sub
+        If Dialog Is Nothing Or Dispatched Then Exit Sub
         Dim Text As FieldInfo = Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim Shown As String = If(Text Is Nothing, Dialog.Text, CStr(Text.GetValue(Dialog)))
         ' A dialog that no answer waits for is closed, so the test fails instead of hanging.
@@ -96,7 +97,9 @@ Friend Module TestUi
             Action = Answers.Dequeue()
             If Text IsNot Nothing Then Messages.Add(Shown)
         End If
+        Dispatched = True
         Dialog.BeginInvoke(Sub()
+                               Dispatched = False
                                Try
                                    Action(Dialog)
                                Catch ex As Exception
