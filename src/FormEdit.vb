@@ -88,7 +88,7 @@ Public Class FormEdit
 #Region "VScrollBarMain"
     Private Sub VScrollBarMain_Scroll(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBarMain.Scroll
         Dim intTemp As Integer = 0
-        intTemp = EditCenterRow + e.NewValue - e.OldValue
+        intTemp = e.NewValue + 9
         If intTemp > 8 And intTemp < Math.Sqrt(EditLevelsetSize) - 10 Then
             EditCenterRow = intTemp
             EditReloadScreen(True, 0)
@@ -99,7 +99,7 @@ Public Class FormEdit
 #Region "HScrollBarMain"
     Private Sub HScrollBarMain_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBarMain.Scroll
         Dim intTemp As Integer = 0
-        intTemp = EditCenterCol + e.NewValue - e.OldValue
+        intTemp = e.NewValue + 9
         If intTemp > 8 And intTemp < Math.Sqrt(EditLevelsetSize) - 10 Then
             EditCenterCol = intTemp
             EditReloadScreen(True, 0)

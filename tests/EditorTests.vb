@@ -53,11 +53,17 @@ Public Class EditorTests
                        ClickView(4, 4)
                        Assert.Equal(1, EditCurMovable(4, 4))
 
-                       ' The bars reach the far edge: a side of 30 scrolls 10 cells each way.
+                       ' The bars reach the far edge: a side of 30 scrolls 10 cells each way. Mono raises
+                       ' each move twice, the second as EndScroll, with no old value; the centre follows
+                       ' the bar's value.
                        Dim Bar As VScrollBar = Forms.FormEdit.VScrollBarMain
                        Assert.Equal(10, Bar.Maximum - Bar.LargeChange + 1)
-                       TestUi.Raise(Bar, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 0, 10, ScrollOrientation.VerticalScroll))
-                       TestUi.Raise(Forms.FormEdit.HScrollBarMain, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 0, 10, ScrollOrientation.HorizontalScroll))
+                       For Each Kind In {ScrollEventType.SmallIncrement, ScrollEventType.EndScroll}
+                           TestUi.Raise(Bar, "OnScroll", New ScrollEventArgs(Kind, 10, ScrollOrientation.VerticalScroll))
+                           TestUi.Raise(Forms.FormEdit.HScrollBarMain, "OnScroll", New ScrollEventArgs(Kind, 1, ScrollOrientation.HorizontalScroll))
+                       Next
+                       Assert.Equal((19, 10), (EditCenterRow, EditCenterCol))
+                       TestUi.Raise(Forms.FormEdit.HScrollBarMain, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 10, ScrollOrientation.HorizontalScroll))
                        PickTile(1)
                        ClickView(19, 19)
                        Assert.Equal(1, EditCurLevelData(0, 29, 29))
