@@ -464,6 +464,7 @@ Module ModuleGame
                     GamePressCol = 0
                     GamePressDir = 0
                     GameKeyPressed = False
+                    GameGuyMoved = False
                 Case False
                     If GamePaused = True And GameLabelControl = False Then
                         Exit Function

@@ -188,6 +188,21 @@ Public Class GameTests
                    End Sub)
     End Sub
 
+    ' A hazard's message takes the key's release; the pause of a dialog that takes the focus then
+    ' drops the press, and the next arrow key moves the player.
+    <Fact>
+    Public Sub ArrowKeysMoveAfterAHazardAndADialog()
+        TestUi.Run(Sub()
+                       Load(New TestLevel().Put(0, 5, 6, 18))
+                       TestUi.Answer(TestUi.Reply("OK"))
+                       TestUi.Raise(Forms.FormGame, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                       TestUi.Raise(Forms.FormGame, "OnLostFocus", EventArgs.Empty)
+                       TestUi.Raise(Forms.FormGame, "OnGotFocus", EventArgs.Empty)
+                       Press(Keys.Down)
+                       AssertPlayerAt(6, 5)
+                   End Sub)
+    End Sub
+
     ' Job 6: the exit scores level * 10 + (time + moves left) * 5, keeps the best score by levelset
     ' file and level title, and offers Next Level, or Exit on the last level.
     <Fact>
