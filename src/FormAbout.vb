@@ -16,8 +16,8 @@ Public Class FormAbout
         End Try
     End Sub
     Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
-        ' The window has no control box, so this button dismisses it; Hide keeps the instance for
-        ' showing again.
-        Me.Hide()
+        ' The window has no control box, so this button dismisses it; Close on a form shown with
+        ' ShowDialog keeps the instance for showing again.
+        Me.Close()
     End Sub
 End Class

@@ -8,7 +8,7 @@ Public Class FormGameLevelCompleted
                 FormGame.PreviousToolStripMenuItem.Enabled = True
                 ' Next is disabled at the levelset's last level.
                 If GameCurLevel = GameLevelsetCountLevel Then FormGame.NextToolStripMenuItem.Enabled = False
-                Hide()
+                Close()
             Case "Exit"
                 End
         End Select
@@ -17,14 +17,14 @@ Public Class FormGameLevelCompleted
     Private Sub ButtonLoadLevelset_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonLoadLevelset.Click
         Select Case FormGame.OpenFileDialogMain.ShowDialog()
             Case DialogResult.OK
-                ' Codes 1 and 2 keep the dialog open; any other result hides it.
+                ' Codes 1 and 2 keep the dialog open; any other result closes it.
                 Select Case GameLoadLevelset(FormGame.OpenFileDialogMain.FileName)
                     Case 1
                         MsgBox("Remazed cannot open the levelset.", vbCritical, "Levelset Error")
                     Case 2
                         MsgBox("Remazed cannot read the levelset.", vbCritical, "Levelset Error")
                     Case Else
-                        Hide()
+                        Close()
                 End Select
         End Select
     End Sub

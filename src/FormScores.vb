@@ -2,7 +2,7 @@ Imports Microsoft.Win32
 
 Public Class FormScores
     Private Sub ButtonClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonClose.Click
-        Hide()
+        Close()
     End Sub
 
     Private Sub ListBoxLevelsets_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListBoxLevelsets.SelectedIndexChanged

@@ -19,7 +19,7 @@ Public Class FormTilesets
     Private Sub ButtonOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonOK.Click
         If LoadTileset(TempCurTileset) = True Then
             CurTileset = TempCurTileset
-            Hide()
+            Close()
             ' The open form repaints with the new images.
             FormGame.Invalidate()
             FormEdit.Invalidate()
@@ -30,6 +30,6 @@ Public Class FormTilesets
     End Sub
 
     Private Sub ButtonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonCancel.Click
-        Hide()
+        Close()
     End Sub
 End Class

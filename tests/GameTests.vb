@@ -204,21 +204,32 @@ Public Class GameTests
     End Sub
 
     ' Job 6: the exit scores level * 10 + (time + moves left) * 5, keeps the best score by levelset
-    ' file and level title, and offers Next Level, or Exit on the last level.
+    ' file and level title, and offers Next Level, or Exit on the last level, and Load Levelset...;
+    ' both buttons leave the game window enabled.
     <Fact>
     Public Sub ExitScoresKeepsTheBestAndOffersTheNextLevel()
         TestUi.Run(Sub()
+                       Dim Path As String = Load(New TestLevel With {.Time = 40, .Moves = 12}.Put(0, 5, 6, 3), New TestLevel With {.Title = "Second"}.Put(0, 5, 6, 3))
                        Dim Shown As New List(Of String)
                        Dim Completed As Action(Of Form) = Sub(Dialog)
                                                                Dim Box As FormGameLevelCompleted = Dialog
                                                                Shown.Add(Box.LabelScore.Text & " " & Box.ButtonNextLevel.Text)
-                                                               If Box.ButtonNextLevel.Text = "Exit" Then Box.Hide() Else TestUi.Reply("Next Level")(Box)
+                                                               If Box.ButtonNextLevel.Text = "Exit" Then
+                                                                   TestUi.Answer(Sub(Open)
+                                                                                     Open.Controls.OfType(Of ComboBox)().First(Function(Entry) Entry.DropDownStyle = ComboBoxStyle.DropDown).Text = Path
+                                                                                     TestUi.Reply("Open")(Open)
+                                                                                 End Sub)
+                                                                   TestUi.Reply("Load Levelset...")(Box)
+                                                               Else
+                                                                   TestUi.Reply("Next Level")(Box)
+                                                               End If
                                                            End Sub
-                       Dim Path As String = Load(New TestLevel With {.Time = 40, .Moves = 12}.Put(0, 5, 6, 3), New TestLevel With {.Title = "Second"}.Put(0, 5, 6, 3))
                        Dim Key As String = "HKEY_CURRENT_USER\Software\minedex\Remazed\Scores\" & IO.Path.GetFileName(Path)
                        Try
-                           TestUi.Answer(Completed, Completed, Completed, Completed)
+                           Forms.FormGame.Show()
+                           TestUi.Answer(Completed, Completed, Completed)
                            Press(Keys.Right)
+                           Assert.True(Forms.FormGame.Enabled)
                            Assert.Equal(2, GameCurLevel)
                            Assert.Equal(265, Remazed.My.Computer.Registry.GetValue(Key, "First", Nothing))
 
@@ -229,10 +240,12 @@ Public Class GameTests
                            Assert.Equal(265, Remazed.My.Computer.Registry.GetValue(Key, "First", Nothing))
 
                            Press(Keys.Right)
-                           Assert.Equal(0, GameLoadLevelset(Path))
+                           Assert.True(Forms.FormGame.Enabled)
+                           TestUi.Answer(Completed)
                            Press(Keys.Right)
                            Assert.Equal({"265 Next Level", "255 Next Level", "20 Exit", "265 Next Level"}, Shown)
                        Finally
+                           Forms.FormGame.Hide()
                            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(Key.Substring("HKEY_CURRENT_USER\".Length), False)
                        End Try
                    End Sub)
@@ -250,7 +263,7 @@ Public Class GameTests
 
                        Dim Name As String = IO.Path.GetFileName(Load(New TestLevel().Put(0, 5, 6, 3)))
                        Dim Listed As New List(Of String)
-                       TestUi.Answer(Sub(Dialog) Dialog.Hide(),
+                       TestUi.Answer(Sub(Dialog) Dialog.Close(),
                                      Sub(Dialog)
                                          Dim Scores As FormScores = Dialog
                                          Listed.AddRange(Scores.ListBoxLevelsets.Items.Cast(Of String)())
@@ -259,8 +272,11 @@ Public Class GameTests
                                          TestUi.Reply("Close")(Scores)
                                      End Sub)
                        Press(Keys.Right)
+                       Forms.FormGame.Show()
                        Forms.FormGame.ScoresToolStripMenuItem.PerformClick()
                        Assert.Equal({Name, "First=10"}, Listed)
+                       Assert.True(Forms.FormGame.Enabled)
+                       Forms.FormGame.Hide()
                    End Sub)
     End Sub
 
@@ -343,9 +359,12 @@ Public Class GameTests
                        Dim License As String = IO.File.ReadAllText(Remazed.My.Application.Info.DirectoryPath & "/LICENSE.TXT")
                        Assert.Contains(Forms.FormAbout.LabelCopyright.Text, License)
                        TestUi.Answer(TestUi.Reply("License"), TestUi.Reply("OK"), TestUi.Reply("Website"), TestUi.Reply("OK"), TestUi.Reply("Close"))
+                       Forms.FormGame.Show()
                        Forms.FormGame.AboutToolStripMenuItem.PerformClick()
                        Assert.Equal({"Remazed cannot load the license file.", "Remazed cannot load the website."}, TestUi.Messages)
                        Assert.False(Forms.FormAbout.Visible)
+                       Assert.True(Forms.FormGame.Enabled)
+                       Forms.FormGame.Hide()
                    End Sub)
     End Sub
 

@@ -44,19 +44,25 @@ Public Class StartAndTilesetTests
                                                                                      TestUi.Reply("OK")(Dialog)
                                                                                  End Sub)
                        Try
+                           Forms.FormGame.Show()
                            TestUi.Answer(Choose("Second"))
                            Forms.FormGame.TilesetsToolStripMenuItem.PerformClick()
                            Assert.Equal("Second", CurTileset)
+                           Assert.True(Forms.FormGame.Enabled)
                            Assert.Equal(Drawing.Color.Red.ToArgb(), CType(Forms.FormGame.ImageListLayer0.Images(0), Drawing.Bitmap).GetPixel(3, 3).ToArgb())
                            Assert.Equal(Drawing.Color.Red.ToArgb(), CType(Forms.FormEdit.ImageListLayer0.Images(0), Drawing.Bitmap).GetPixel(3, 3).ToArgb())
 
+                           Forms.FormEdit.Show()
                            TestUi.Answer(Choose("Broken"), TestUi.Reply("OK"), TestUi.Reply("Cancel"))
                            Forms.FormEdit.TilesetsToolStripMenuItem.PerformClick()
                            Assert.Equal({"Remazed cannot load the tileset."}, TestUi.Messages)
+                           Assert.True(Forms.FormEdit.Enabled)
                            Assert.Equal("Second", CurTileset)
                            Assert.Equal(TilesCountLayer1 + 1, Forms.FormGame.ImageListLayer1.Images.Count)
                            Assert.Equal(Drawing.Color.Red.ToArgb(), CType(Forms.FormGame.ImageListLayer0.Images(0), Drawing.Bitmap).GetPixel(3, 3).ToArgb())
                        Finally
+                           Forms.FormGame.Hide()
+                           Forms.FormEdit.Hide()
                            CurTileset = "Default"
                            LoadTileset(CurTileset)
                            IO.Directory.Delete(Folder & "Second", True)
