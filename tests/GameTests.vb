@@ -226,6 +226,7 @@ Public Class GameTests
                                                            End Sub
                        Dim Key As String = "HKEY_CURRENT_USER\Software\minedex\Remazed\Scores\" & IO.Path.GetFileName(Path)
                        Try
+                           Forms.FormGame.OpenFileDialogMain.InitialDirectory = IO.Path.GetDirectoryName(Path)
                            Forms.FormGame.Show()
                            TestUi.Answer(Completed, Completed, Completed)
                            Press(Keys.Right)

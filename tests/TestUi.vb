@@ -12,6 +12,8 @@ Friend Module TestUi
     Public ReadOnly Messages As New List(Of String)
     Private ReadOnly Unexpected As New List(Of String)
     Private Dispatched As Boolean = False
+    ' The dialogs whose answer is still running, as when a button's handler opens another dialog.
+    Private ReadOnly Answering As New List(Of Form)
 
     ''' <summary>
     ''' The program's default form instances.
@@ -85,7 +87,7 @@ Friend Module TestUi
     End Function
 
     Private Sub Watcher_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watcher.Tick
-        Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        Dim Dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not Answering.Contains(f))
         If Dialog Is Nothing Or Dispatched Then Exit Sub
         Dim Text As FieldInfo = Dialog.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         Dim Shown As String = If(Text Is Nothing, Dialog.Text, CStr(Text.GetValue(Dialog)))
@@ -100,11 +102,14 @@ Friend Module TestUi
         Dispatched = True
         Dialog.BeginInvoke(Sub()
                                Dispatched = False
+                               Answering.Add(Dialog)
                                Try
                                    Action(Dialog)
                                Catch ex As Exception
                                    Unexpected.Add(ex.Message)
                                    Dialog.Close()
+                               Finally
+                                   Answering.Remove(Dialog)
                                End Try
                            End Sub)
     End Sub
