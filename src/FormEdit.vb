@@ -5,13 +5,20 @@ Public Class FormEdit
             Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save Levelset")
                 Case MsgBoxResult.Yes
                     If Not EditCurLevelset = Nothing Then
-                        EditSaveLevelset(EditCurLevelset)
+                        If EditSaveLevelset(EditCurLevelset) = 1 Then
+                            MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
+                        End If
                     Else
                         If SaveFileDialogMain.ShowDialog = Windows.Forms.DialogResult.OK Then
                             If EditSaveLevelset(SaveFileDialogMain.FileName) = 1 Then
                                 MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
                             End If
                         End If
+                    End If
+                    ' A cancelled or failed save keeps the editor open on the levelset.
+                    If EditLevelsetSaved = False Then
+                        e.Cancel = True
+                        Exit Sub
                     End If
                 Case MsgBoxResult.Cancel
                     e.Cancel = True
@@ -110,9 +117,15 @@ Public Class FormEdit
 #Region "FileToolStripMenu"
     Private Sub NewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewToolStripMenuItem.Click
         Dim intTemp As Integer = 0
+        Dim strTemp As String = ""
         Do
             Try
-                intTemp = InputBox("Enter the height/width of the levelset (a number between 20 and 100).", "Enter Dimensions")
+                ' An empty answer is Cancel; any other that is not a number asks again.
+                strTemp = InputBox("Enter the height/width of the levelset (a number between 20 and 100).", "Enter Dimensions")
+                If strTemp = "" Then
+                    Exit Do
+                End If
+                intTemp = strTemp
                 If intTemp > 100 Or intTemp < 20 Then
                     MsgBox("Enter a number between 20 and 100.")
                     Continue Do
@@ -121,6 +134,8 @@ Public Class FormEdit
                     EditNewLevelset()
                 End If
             Catch
+                MsgBox("Enter a number between 20 and 100.")
+                Continue Do
             End Try
             Exit Do
         Loop
@@ -139,7 +154,9 @@ Public Class FormEdit
 
     Private Sub SaveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripMenuItem.Click
         If Not EditCurLevelset = Nothing Then
-            EditSaveLevelset(EditCurLevelset)
+            If EditSaveLevelset(EditCurLevelset) = 1 Then
+                MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
+            End If
         Else
             If SaveFileDialogMain.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If EditSaveLevelset(SaveFileDialogMain.FileName) = 1 Then
@@ -162,13 +179,19 @@ Public Class FormEdit
             Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save Levelset")
                 Case MsgBoxResult.Yes
                     If Not EditCurLevelset = Nothing Then
-                        EditSaveLevelset(EditCurLevelset)
+                        If EditSaveLevelset(EditCurLevelset) = 1 Then
+                            MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
+                        End If
                     Else
                         If SaveFileDialogMain.ShowDialog = Windows.Forms.DialogResult.OK Then
                             If EditSaveLevelset(SaveFileDialogMain.FileName) = 1 Then
                                 MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
                             End If
                         End If
+                    End If
+                    ' A cancelled or failed save keeps the editor open on the levelset.
+                    If EditLevelsetSaved = False Then
+                        Exit Sub
                     End If
                 Case MsgBoxResult.Cancel
                     Exit Sub
@@ -396,7 +419,9 @@ Public Class FormEdit
     Private Sub CurrentLevelToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CurrentLevelToolStripMenuItem.Click
         If EditLevelsetSaved = False Then
             If Not EditCurLevelset = Nothing Then
-                EditSaveLevelset(EditCurLevelset)
+                If EditSaveLevelset(EditCurLevelset) = 1 Then
+                    MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
+                End If
             Else
                 If SaveFileDialogMain.ShowDialog = Windows.Forms.DialogResult.OK Then
                     EditSaveLevelset(SaveFileDialogMain.FileName)
@@ -420,7 +445,9 @@ Public Class FormEdit
     Private Sub LevelsetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LevelsetToolStripMenuItem.Click
         If EditLevelsetSaved = False Then
             If Not EditCurLevelset = Nothing Then
-                EditSaveLevelset(EditCurLevelset)
+                If EditSaveLevelset(EditCurLevelset) = 1 Then
+                    MsgBox("Remazed cannot save the levelset.", MsgBoxStyle.Critical, "Levelset Error")
+                End If
             Else
                 If SaveFileDialogMain.ShowDialog = Windows.Forms.DialogResult.OK Then
                     EditSaveLevelset(SaveFileDialogMain.FileName)

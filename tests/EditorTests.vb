@@ -255,7 +255,8 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 23: closing the editor with unsaved changes asks to save; Cancel keeps it open.
+    ' Job 23: closing the editor with unsaved changes asks to save; Cancel, or a save that fails,
+    ' keeps it open.
     <Fact>
     Public Sub ClosingAsksToSaveAndCancelKeepsTheEditor()
         TestUi.Run(Sub()
@@ -267,6 +268,13 @@ Public Class EditorTests
                        Assert.True(Closing.Cancel)
                        Assert.Equal({"Would you like to save the current levelset?", "Would you like to save the current levelset?"}, TestUi.Messages)
                        Assert.False(EditLevelsetSaved)
+
+                       EditCurLevelset = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"), "missing.set")
+                       Closing = New FormClosingEventArgs(CloseReason.UserClosing, False)
+                       TestUi.Answer(TestUi.Reply("Yes"), TestUi.Reply("OK"))
+                       TestUi.Raise(Forms.FormEdit, "OnFormClosing", Closing)
+                       Assert.True(Closing.Cancel)
+                       Assert.Equal("Remazed cannot save the levelset.", TestUi.Messages.Last())
                    End Sub)
     End Sub
 End Class
