@@ -349,8 +349,8 @@ Public Class FormGame
         GameReloadScreen(False, GameCurLevel - 1)
         ' Going back always leaves a later level, so Next is enabled again.
         NextToolStripMenuItem.Enabled = True
-        ' Previous is disabled only when GameCurLevel reads 0 after the reload.
-        If GameCurLevel = 0 Then
+        ' Previous is disabled once GameCurLevel is the first level after the reload.
+        If GameCurLevel = 1 Then
 
             'The level is the first
             PreviousToolStripMenuItem.Enabled = False

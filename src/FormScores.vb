@@ -19,5 +19,6 @@ Public Class FormScores
             ListBoxLevels.Items.Add(strScores(intScores))
             ListBoxScores.Items.Add(regScores.GetValue(strScores(intScores)))
         Next
+        regScores.Close()
     End Sub
 End Class

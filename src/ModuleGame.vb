@@ -420,6 +420,7 @@ Module ModuleGame
                     FormGame.ImageListLayer0.Draw(objMyGraphics, GamePrintPosX, GamePrintPosY, 0)
                 End If
             Next
+            objMyGraphics.Dispose()
             ' Previous is disabled on level 1 and Next on the last level, so menu navigation stays
             ' within 1 to GameLevelsetCountLevel.
             If GameCurLevel = 1 Then
@@ -533,6 +534,7 @@ Module ModuleGame
             For GameCounter = 0 To GameScoresSubKeys.Length - 1
                 FormScores.ListBoxLevelsets.Items.Add(GameScoresSubKeys(GameCounter))
             Next
+            objScoresKey.Close()
             FormScores.ShowDialog()
             Return True
         Catch
@@ -553,16 +555,20 @@ Module ModuleGame
             Dim GameForce As Boolean = False
             Dim GameShift As Boolean = False
             Dim GameMove2x As Boolean = False
+            Dim GameCrateFloor As Integer = -1
+            Dim GameCrateMovable As Integer = 0
             ' Layer 1 of the cell ahead is checked first. A crate (5) is pushed into the cell two
             ' ahead, which must have an empty layer 1; the layer 0 tile there decides what happens
             ' to the crate. The crate is written to its new cell here, before the floor of the
-            ' cell ahead is checked below.
+            ' cell ahead is checked below; a move that floor refuses puts that cell back.
             Select Case GameCurLevelData(1, GameCurRow + GameTimerRow, GameCurCol + GameTimerCol)
                 Case 5
                     Select Case GameCurLevelData(1, GameCurRow + (GameTimerRow * 2), GameCurCol + (GameTimerCol * 2))
                         Case Is > 0
                             GameMove = False
                         Case Else
+                            GameCrateFloor = GameCurLevelData(0, GameCurRow + (GameTimerRow * 2), GameCurCol + (GameTimerCol * 2))
+                            GameCrateMovable = GameCurMovable(GameCurRow + GameTimerRow * 2, GameCurCol + GameTimerCol * 2)
                             Select Case GameCurLevelData(0, GameCurRow + (GameTimerRow * 2), GameCurCol + (GameTimerCol * 2))
                                 Case 0
                                     ' On plain floor or tile 5, the crate just moves.
@@ -942,84 +948,103 @@ Module ModuleGame
                 End If
                 ' With no move limit, GameCurMove stays 0. The limit is handled before GameAction
                 ' below, and that order decides the outcome when the last move lands on an action
-                ' tile.
+                ' tile: the level restarts, and the action is dropped.
                 If Not (GameCurMove = 0) Then
                     GameCurMove = GameCurMove - 1
                     FormGame.LabelMove.Text = GameCurMove
                     If GameCurMove = 0 Then
                         MsgBox("Oops! Out of moves!", MsgBoxStyle.Exclamation, "Oops!")
                         GameReloadScreen(False, GameCurLevel)
+                        GameAction = 0
                     End If
                 End If
             Else
-                ' A refused move still reacts to the floor the player is standing on. Tile 7
-                ' bounces the player back opposite to the attempted direction: a blocked step up
-                ' (2) becomes a push down (1).
+                ' The crate stays where it was, and the cell it was pushed into is as it was.
+                If GameCrateFloor <> -1 Then
+                    GameCurLevelData(0, GameCurRow + (GameTimerRow * 2), GameCurCol + (GameTimerCol * 2)) = GameCrateFloor
+                    GameCurLevelData(1, GameCurRow + (GameTimerRow * 2), GameCurCol + (GameTimerCol * 2)) = 0
+                    GameCurMovable(GameCurRow + GameTimerRow * 2, GameCurCol + GameTimerCol * 2) = GameCrateMovable
+                    GameReloadScreen(True, 0)
+                End If
+                ' A refused move still reacts to the floor the player is standing on, unless the
+                ' item that switches that tile off is held, as on entry. Tile 7 bounces the player
+                ' back opposite to the attempted direction: a blocked step up (2) becomes a push
+                ' down (1).
                 Select Case GameCurLevelData(0, GameCurRow, GameCurCol)
                     Case 7
-                        GameForceRow = GameTimerRow * -1
-                        GameForceCol = GameTimerCol * -1
-                        Select Case GameTimerDir
-                            Case 1
-                                GameForceDir = 2
-                            Case 2
-                                GameForceDir = 1
-                            Case 3
-                                GameForceDir = 4
-                            Case 4
-                                GameForceDir = 3
-                        End Select
-                        GameForce = True
+                        If GameObjects(4) <> 1 Then
+                            GameForceRow = GameTimerRow * -1
+                            GameForceCol = GameTimerCol * -1
+                            Select Case GameTimerDir
+                                Case 1
+                                    GameForceDir = 2
+                                Case 2
+                                    GameForceDir = 1
+                                Case 3
+                                    GameForceDir = 4
+                                Case 4
+                                    GameForceDir = 3
+                            End Select
+                            GameForce = True
+                        End If
                     ' Corner tiles send a blocked player out through their other open side. On
                     ' tile 8, a blocked step down becomes a push right, and a blocked step right
                     ' becomes a push down.
                     Case 8
-                        If GameTimerRow = 1 Then
-                            GameForceRow = 0
-                            GameForceCol = 1
-                            GameForceDir = 4
-                            GameForce = True
-                        ElseIf GameTimerCol = 1 Then
-                            GameForceRow = 1
-                            GameForceCol = 0
-                            GameForceDir = 1
-                            GameForce = True
+                        If GameObjects(4) <> 1 Then
+                            If GameTimerRow = 1 Then
+                                GameForceRow = 0
+                                GameForceCol = 1
+                                GameForceDir = 4
+                                GameForce = True
+                            ElseIf GameTimerCol = 1 Then
+                                GameForceRow = 1
+                                GameForceCol = 0
+                                GameForceDir = 1
+                                GameForce = True
+                            End If
                         End If
                     Case 9
-                        If GameTimerRow = 1 Then
-                            GameForceRow = 0
-                            GameForceCol = -1
-                            GameForceDir = 3
-                            GameForce = True
-                        ElseIf GameTimerCol = -1 Then
-                            GameForceRow = 1
-                            GameForceCol = 0
-                            GameForceDir = 1
-                            GameForce = True
+                        If GameObjects(4) <> 1 Then
+                            If GameTimerRow = 1 Then
+                                GameForceRow = 0
+                                GameForceCol = -1
+                                GameForceDir = 3
+                                GameForce = True
+                            ElseIf GameTimerCol = -1 Then
+                                GameForceRow = 1
+                                GameForceCol = 0
+                                GameForceDir = 1
+                                GameForce = True
+                            End If
                         End If
                     Case 10
-                        If GameTimerRow = -1 Then
-                            GameForceRow = 0
-                            GameForceCol = -1
-                            GameForceDir = 3
-                            GameForce = True
-                        ElseIf GameTimerCol = -1 Then
-                            GameForceRow = -1
-                            GameForceCol = 0
-                            GameForceDir = 2
-                            GameForce = True
+                        If GameObjects(4) <> 1 Then
+                            If GameTimerRow = -1 Then
+                                GameForceRow = 0
+                                GameForceCol = -1
+                                GameForceDir = 3
+                                GameForce = True
+                            ElseIf GameTimerCol = -1 Then
+                                GameForceRow = -1
+                                GameForceCol = 0
+                                GameForceDir = 2
+                                GameForce = True
+                            End If
                         End If
                     Case 11
-                        If GameTimerRow = -1 Then
-                            GameForceRow = 0
-                            GameForceCol = 1
-                            GameForceDir = 4
-                            GameForce = True
-                        ElseIf GameTimerCol = 1 Then
-                            GameForceRow = -1
-                            GameForceCol = 0
-                            GameForceDir = 2
-                            GameForce = True
+                        If GameObjects(4) <> 1 Then
+                            If GameTimerRow = -1 Then
+                                GameForceRow = 0
+                                GameForceCol = 1
+                                GameForceDir = 4
+                                GameForce = True
+                            ElseIf GameTimerCol = 1 Then
+                                GameForceRow = -1
+                                GameForceCol = 0
+                                GameForceDir = 2
+                                GameForce = True
+                            End If
                         End If
                     Case 12
                         If GameObjects(5) <> 1 Then
@@ -1050,51 +1075,53 @@ Module ModuleGame
                             GameShift = True
                         End If
                     Case 16
-                        If GameForceMove = False Then
-                            Select Case GameCurShiftDir
-                                Case 1
-                                    GameForceRow = -1
-                                    GameForceCol = 0
-                                    GameForceDir = 2
-                                Case 2
-                                    GameForceRow = 0
-                                    GameForceCol = 1
-                                    GameForceDir = 4
-                                Case 3
-                                    GameForceRow = 1
-                                    GameForceCol = 0
-                                    GameForceDir = 1
-                                Case 4
-                                    GameForceRow = 0
-                                    GameForceCol = -1
-                                    GameForceDir = 3
-                            End Select
-                            GameForce = True
-                        Else
-                            Select Case GameCurShiftDir
-                                Case 1
-                                    GamePressRow = -1
-                                    GamePressCol = 0
-                                    GamePressDir = 2
-                                Case 2
-                                    GamePressRow = 0
-                                    GamePressCol = 1
-                                    GamePressDir = 4
-                                Case 3
-                                    GamePressRow = 1
-                                    GamePressCol = 0
-                                    GamePressDir = 1
-                                Case 4
-                                    GamePressRow = 0
-                                    GamePressCol = -1
-                                    GamePressDir = 3
-                            End Select
-                            GameMove2x = True
-                        End If
-                        If GameCurShiftDir = 4 Then
-                            GameCurShiftDir = 1
-                        Else
-                            GameCurShiftDir = GameCurShiftDir + 1
+                        If GameObjects(5) <> 1 Then
+                            If GameForceMove = False Then
+                                Select Case GameCurShiftDir
+                                    Case 1
+                                        GameForceRow = -1
+                                        GameForceCol = 0
+                                        GameForceDir = 2
+                                    Case 2
+                                        GameForceRow = 0
+                                        GameForceCol = 1
+                                        GameForceDir = 4
+                                    Case 3
+                                        GameForceRow = 1
+                                        GameForceCol = 0
+                                        GameForceDir = 1
+                                    Case 4
+                                        GameForceRow = 0
+                                        GameForceCol = -1
+                                        GameForceDir = 3
+                                End Select
+                                GameForce = True
+                            Else
+                                Select Case GameCurShiftDir
+                                    Case 1
+                                        GamePressRow = -1
+                                        GamePressCol = 0
+                                        GamePressDir = 2
+                                    Case 2
+                                        GamePressRow = 0
+                                        GamePressCol = 1
+                                        GamePressDir = 4
+                                    Case 3
+                                        GamePressRow = 1
+                                        GamePressCol = 0
+                                        GamePressDir = 1
+                                    Case 4
+                                        GamePressRow = 0
+                                        GamePressCol = -1
+                                        GamePressDir = 3
+                                End Select
+                                GameMove2x = True
+                            End If
+                            If GameCurShiftDir = 4 Then
+                                GameCurShiftDir = 1
+                            Else
+                                GameCurShiftDir = GameCurShiftDir + 1
+                            End If
                         End If
                 End Select
             End If
@@ -1493,9 +1520,9 @@ Module ModuleGame
     End Function
 
     ''' <summary>
-    ''' Restores a saved position into the current level. Returns 0 on success, 1 if the file cannot
-    ''' be read, and 2 if it is rejected. The grid is read using the current GameLevelsetSize and
-    ''' GameCurLevelData, so a levelset with the same size must already be loaded.
+    ''' Restores a saved position, with its level number, items and count. Returns 0 on success, 1 if
+    ''' the file cannot be read, and 2 if it is rejected. The grid is read using the current
+    ''' GameLevelsetSize and GameCurLevelData, so a levelset with the same size must already be loaded.
     ''' </summary>
     Function GameLoadSession(ByVal GameSessionPath As String) As Integer
         Dim GameSessionData As Byte() = Nothing
@@ -1514,12 +1541,13 @@ Module ModuleGame
             End If
             GameSessionMagic = BitConverter.ToString(GameSessionData, 0, 7)
 
-            ' Offset 7 holds the saved level number. It is skipped, and GameCurLevel keeps its
-            ' value.
+            ' Offset 7 holds the saved level number, which becomes GameCurLevel.
             Dim GameReadBytePos As Integer = 7
             Dim GameReadByteSize As Integer = 0
             GameReadByteSize = BitConverter.ToInt32(GameSessionData, GameReadBytePos)
             GameReadBytePos = GameReadBytePos + 4
+            GameCurLevel = GameReadByteSize
+            FormGame.LabelLevel.Text = GameCurLevel
 
             Dim GameCounter As Integer = 0
             Dim GameCounterSub As Integer = 0
@@ -1535,7 +1563,7 @@ Module ModuleGame
                 Next
             Next
             ' Same header block format as a levelset. Ids 1 to 3 are read unconditionally, so the
-            ' count must be at least 3.
+            ' count must be at least 3; ids 4 and 5 are read where the count is 5.
             Dim GameLevelHeadersCount As Integer = 0
             GameLevelHeadersCount = BitConverter.ToInt32(GameSessionData, GameReadBytePos)
             GameReadBytePos = GameReadBytePos + 4
@@ -1576,8 +1604,8 @@ Module ModuleGame
             GameCurMove = BitConverter.ToInt32(GameCurMoveByte, 0)
 
             ' Header 3 holds 12-byte records: row, col and direction, each an Int32. Only the
-            ' listed cells are written. GameObjects and GameCount are not part of the file and
-            ' keep their current values.
+            ' listed cells get a direction; every other cell has none.
+            ReDim GameCurMovable(Int(Sqrt(GameLevelsetSize) - 1), Int(Sqrt(GameLevelsetSize) - 1))
             For GameCounter = 0 To GameLevelHeadersSize(3) - 1 Step 12
                 Dim GameCurMovableRow(3) As Byte
                 Dim GameCurMovableCol(3) As Byte
@@ -1593,6 +1621,23 @@ Module ModuleGame
                 Next
                 GameCurMovable(BitConverter.ToInt32(GameCurMovableRow, 0), BitConverter.ToInt32(GameCurMovableCol, 0)) = BitConverter.ToInt32(GameCurMovableDirection, 0)
             Next
+
+            ' Header 4 holds the eight GameObjects entries and header 5 GameCount, each an Int32.
+            ' A session saved without them keeps the current values.
+            If GameLevelHeadersCount >= 5 Then
+                Dim GameObjectsByte(35) As Byte
+                For GameCounter = 0 To 31
+                    GameObjectsByte(GameCounter) = GameLevelHeaders(4, GameCounter)
+                Next
+                For GameCounter = 0 To 3
+                    GameObjectsByte(32 + GameCounter) = GameLevelHeaders(5, GameCounter)
+                Next
+                For GameCounter = 0 To 7
+                    GameObjects(GameCounter) = BitConverter.ToInt32(GameObjectsByte, GameCounter * 4)
+                Next
+                GameCount = BitConverter.ToInt32(GameObjectsByte, 32)
+                FormGame.LabelCount.Text = GameCount
+            End If
 
             ' Redraws from the restored state without resetting it. A result of 1 from
             ' GameReloadScreen becomes 2.
@@ -1630,11 +1675,11 @@ Module ModuleGame
                 Next
             Next
 
-            ' An upper bound of 38 + 2S + 8 + 12n gives exactly the number of bytes written: 7
-            ' signature, 4 level, 2S cells, 4 header count, 12 each for time and moves, and 8 +
-            ' 12n for the direction header. For S = 400 and n = 3, that is 883 bytes, with top
-            ' index 882.
-            Dim GameSessionData(38 + (2 * GameLevelsetSize) + GameLevelHeadersSize(0) + GameLevelHeadersSize(1) + (GameLevelHeadersCount * 12)) As Byte
+            ' An upper bound of 90 + 2S + 8 + 12n gives exactly the number of bytes written: 7
+            ' signature, 4 level, 2S cells, 4 header count, 12 each for time and moves, 8 + 12n
+            ' for the direction header, 40 for the items header and 12 for the count header. For
+            ' S = 400 and n = 3, that is 935 bytes, with top index 934.
+            Dim GameSessionData(90 + (2 * GameLevelsetSize) + GameLevelHeadersSize(0) + GameLevelHeadersSize(1) + (GameLevelHeadersCount * 12)) As Byte
 
             ' Seven fixed signature bytes come first.
             GameSessionData(0) = 114
@@ -1669,8 +1714,8 @@ Module ModuleGame
                 Next
             Next
 
-            ' Header count 3, then header 1 (id 1, size 4) holding the remaining time.
-            GameSessionData(GamePos) = 3
+            ' Header count 5, then header 1 (id 1, size 4) holding the remaining time.
+            GameSessionData(GamePos) = 5
             GameSessionData(GamePos + 1) = 0
             GameSessionData(GamePos + 2) = 0
             GameSessionData(GamePos + 3) = 0
@@ -1763,6 +1808,16 @@ Module ModuleGame
 
                     End If
                 Next
+            Next
+
+            ' Header 4: id 4, size 32, the eight GameObjects entries. Header 5: id 5, size 4,
+            ' GameCount.
+            Dim GameItemsHeader As New List(Of Integer) From {4, 32}
+            GameItemsHeader.AddRange(GameObjects)
+            GameItemsHeader.AddRange({5, 4, GameCount})
+            For Each GameValue As Integer In GameItemsHeader
+                BitConverter.GetBytes(GameValue).CopyTo(GameSessionData, GamePos)
+                GamePos = GamePos + 4
             Next
 
             ' Append False replaces any existing file.

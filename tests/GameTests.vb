@@ -49,16 +49,20 @@ Public Class GameTests
     End Sub
 
     ' A wall refuses the step; a crate moves onto floor, fills a hole, and is refused by a wall or
-    ' another crate.
+    ' another crate; a crate on a corner tile that refuses the player stays one crate.
     <Fact>
     Public Sub WallsRefuseAndCratesArePushed()
         TestUi.Run(Sub()
                        Dim Level As New TestLevel()
                        Level.Put(0, 5, 6, 1).Put(1, 4, 5, 5).Put(0, 2, 5, 6)
                        Level.Put(1, 3, 4, 5).Put(0, 3, 3, 1).Put(1, 3, 6, 5).Put(1, 3, 7, 5)
+                       Level.Put(1, 5, 4, 5).Put(0, 5, 4, 10)
                        Load(Level)
                        Press(Keys.Right)
                        AssertPlayerAt(5, 5)
+                       Press(Keys.Left)
+                       AssertPlayerAt(5, 5)
+                       Assert.Equal((5, 0), (GameCurLevelData(1, 5, 4), GameCurLevelData(1, 5, 3)))
                        Press(Keys.Up)
                        AssertPlayerAt(4, 5)
                        Assert.Equal(5, GameCurLevelData(1, 3, 5))
@@ -101,11 +105,12 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' The move limit counts down, and the last move restarts the level with its message.
+    ' The move limit counts down, and the last move restarts the level with its message, even
+    ' onto the exit.
     <Fact>
     Public Sub MoveLimitCountsDownThenRestarts()
         TestUi.Run(Sub()
-                       Load(New TestLevel With {.Moves = 2})
+                       Load(New TestLevel With {.Moves = 2}.Put(0, 5, 7, 3))
                        Press(Keys.Right)
                        Assert.Equal("1", Forms.FormGame.LabelMove.Text)
                        TestUi.Answer(TestUi.Reply("OK"))
@@ -134,16 +139,24 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' A force tile's step and a shift tile's step are carried out by TimerMoveMain's tick.
+    ' A force tile's step and a shift tile's step are carried out by TimerMoveMain's tick; with
+    ' the item that switches force tiles off, a refused move on one forces nothing.
     <Fact>
     Public Sub ForceAndShiftTilesCarryThePlayerOnTheTick()
         TestUi.Run(Sub()
-                       Load(New TestLevel().Put(0, 5, 6, 7).Put(0, 5, 7, 13))
+                       Load(New TestLevel().Put(0, 5, 6, 7).Put(0, 5, 7, 13).Put(0, 6, 5, 27).Put(0, 7, 5, 7).Put(0, 8, 5, 1))
                        Press(Keys.Right)
                        AssertPlayerAt(5, 6)
                        Tick(1)
                        AssertPlayerAt(5, 8)
                        Assert.Equal((0, 0), (GameForceDir, GameShiftDir))
+
+                       GameReloadScreen(False, 1)
+                       Press(Keys.Down)
+                       Press(Keys.Down)
+                       Press(Keys.Down)
+                       AssertPlayerAt(7, 5)
+                       Assert.Equal(0, GameForceDir)
                    End Sub)
     End Sub
 
@@ -281,25 +294,29 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Jobs 8 and 9: a saved session loads back its cells, time, moves and directions; a missing
-    ' file gives 1 and a wrong signature 2.
+    ' Jobs 8 and 9: a saved session loads back its level, cells, time, moves, directions, items
+    ' and count, from another level; a missing file gives 1 and a wrong signature 2.
     <Fact>
     Public Sub SavedSessionLoadsBack()
         TestUi.Run(Sub()
-                       Load(New TestLevel With {.Time = 50, .Moves = 20}.Put(1, 10, 10, 6))
+                       Load(New TestLevel With {.Time = 50, .Moves = 20}.Put(1, 10, 10, 6).Put(0, 5, 6, 23).Put(0, 6, 6, 32), New TestLevel().Put(1, 12, 12, 6))
                        Press(Keys.Right)
+                       Press(Keys.Down)
                        Tick(10)
                        Dim Path As String = IO.Path.ChangeExtension(TestLevel.Write(New TestLevel()), ".ses")
                        Assert.Equal(0, GameSaveSession(Path))
 
-                       GameReloadScreen(False, 1)
+                       GameReloadScreen(False, 2)
                        AssertPlayerAt(5, 5)
                        Assert.Equal(0, GameLoadSession(Path))
-                       AssertPlayerAt(5, 6)
-                       Assert.Equal((49, 19), (GameCurTime, GameCurMove))
+                       Assert.Equal(1, GameCurLevel)
+                       AssertPlayerAt(6, 6)
+                       Assert.Equal((49, 18), (GameCurTime, GameCurMove))
+                       Assert.Equal((1, 10), (GameObjects(0), GameCount))
                        Assert.Equal(6, GameCurLevelData(1, 10, 5))
                        Assert.Equal(0, GameCurLevelData(1, 10, 10))
                        Assert.Equal(3, GameCurMovable(10, 5))
+                       Assert.Equal(0, GameCurMovable(12, 12))
 
                        Assert.Equal(1, GameLoadSession(Path & ".missing"))
                        Dim Data As Byte() = IO.File.ReadAllBytes(Path)
