@@ -122,15 +122,12 @@ Module ModuleGame
             Return 1
         End Try
 
-        Dim GameLevelsetMagic As String = ""
-
         Try
             ' A file shorter than 15 bytes throws here and ends in the Catch below with 2. The
             ' square-root test limits the tile count to 400 through 10000.
-            If (BitConverter.ToString(GameLevelsetData, 0, 7) <> "72-65-6D-61-7A-65-64") Or Math.Sqrt(BitConverter.ToInt32(GameLevelsetData, 11)) > 100 Or Math.Sqrt(BitConverter.ToInt32(GameLevelsetData, 11)) < 20 Then
+            If (BitConverter.ToString(GameLevelsetData, 0, 7) <> ID) Or Math.Sqrt(BitConverter.ToInt32(GameLevelsetData, 11)) > 100 Or Math.Sqrt(BitConverter.ToInt32(GameLevelsetData, 11)) < 20 Then
                 Return 2
             End If
-            GameLevelsetMagic = BitConverter.ToString(GameLevelsetData, 0, 7)
             ' From here on the global level arrays are replaced before the rest of the file is
             ' parsed. A later failure therefore returns 2 with them already changed, while
             ' GameCurLevelset keeps the old path.
@@ -206,13 +203,13 @@ Module ModuleGame
                 For GameCounter = 0 To GameLevelHeadersSize(3) - 1
                     GameLevelTimeLimitByte(GameCounter) = GameLevelHeaders(3, GameCounter)
                 Next
-                GameLevelTimeLimit(GameLevel) = System.BitConverter.ToInt32(GameLevelTimeLimitByte, 0)
+                GameLevelTimeLimit(GameLevel) = BitConverter.ToInt32(GameLevelTimeLimitByte, 0)
                 ' Header 4 is the move limit, with the same 4-byte rule as the time limit.
                 Dim GameLevelMoveLimitByte(3) As Byte
                 For GameCounter = 0 To GameLevelHeadersSize(4) - 1
                     GameLevelMoveLimitByte(GameCounter) = GameLevelHeaders(4, GameCounter)
                 Next
-                GameLevelMoveLimit(GameLevel) = System.BitConverter.ToInt32(GameLevelMoveLimitByte, 0)
+                GameLevelMoveLimit(GameLevel) = BitConverter.ToInt32(GameLevelMoveLimitByte, 0)
                 ' Header 5 is a list of 8-byte records, each an Int32 tile index followed by an
                 ' Int32 direction. Its size is expected to be a multiple of 8.
                 For GameCounter = 0 To GameLevelHeadersSize(5) - 1 Step 8
@@ -224,11 +221,9 @@ Module ModuleGame
                     For GameCounterSub = GameCounter + 4 To GameCounter + 7
                         GameLevelMovableDirection(GameCounterSub - GameCounter - 4) = GameLevelHeaders(5, GameCounterSub)
                     Next
-                    Dim GameCreature As Integer = 0
-                    GameCreature = System.BitConverter.ToInt32(GameLevelMovableCreature, 0)
                     ' A tile index outside 0 to GameLevelsetSize - 1 throws, and the load returns
                     ' 2.
-                    GameLevelMovable(GameCreature, GameLevel) = System.BitConverter.ToInt32(GameLevelMovableDirection, 0)
+                    GameLevelMovable(BitConverter.ToInt32(GameLevelMovableCreature, 0), GameLevel) = BitConverter.ToInt32(GameLevelMovableDirection, 0)
                 Next
             Next
             ' Set only after every level has been parsed. GameLevelCompleted uses the file name
@@ -496,7 +491,7 @@ Module ModuleGame
             ' scores higher. Example: level 3 with 40 time and 12 moves left gives 30 + 200 + 60 =
             ' 290. On a level without limits both counters are 0, and the score is the level times
             ' 10.
-            GameScore = Int(GameCurLevel * 10 + GameCurTime * 5 + GameCurMove * 5)
+            GameScore = GameCurLevel * 10 + GameCurTime * 5 + GameCurMove * 5
             FormGameLevelCompleted.LabelScore.Text = GameScore
             ' On the last level, the next-level button is relabelled Exit; on any other it reads
             ' Next Level again.
@@ -528,7 +523,7 @@ Module ModuleGame
         Try
             GamePause(True, False)
             FormScores.ListBoxLevelsets.Items.Clear()
-            Dim objScoresKey As RegistryKey = CType(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\minedex\Remazed\Scores", True), RegistryKey)
+            Dim objScoresKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\minedex\Remazed\Scores", True)
             Dim GameScoresSubKeys() As String = objScoresKey.GetSubKeyNames
             Dim GameCounter As Integer = 0
             For GameCounter = 0 To GameScoresSubKeys.Length - 1
@@ -550,11 +545,10 @@ Module ModuleGame
     Function GameMoveGuy(ByVal GameTimerRow As Integer, ByVal GameTimerCol As Integer, ByVal GameTimerDir As Integer, ByVal GameForceMove As Boolean) As Integer
         Try
             Dim GameMove As Boolean = True
-            Dim GameCrate2x As Boolean = False
+            Dim GameCreatureAhead As Boolean = False
             Dim GameAction As Integer = 0
             Dim GameForce As Boolean = False
             Dim GameShift As Boolean = False
-            Dim GameMove2x As Boolean = False
             Dim GameCrateFloor As Integer = -1
             Dim GameCrateMovable As Integer = 0
             ' Layer 1 of the cell ahead is checked first. A crate (5) is pushed into the cell two
@@ -678,7 +672,7 @@ Module ModuleGame
                 ' A creature ahead does not block. The player steps onto it, and GameAction 5
                 ' restarts the level below.
                 Case Is > 5
-                    GameCrate2x = True
+                    GameCreatureAhead = True
             End Select
 
             ' Floor tile of the cell ahead. Tile 1 blocks. Tile 2 becomes 1 once entered, so it
@@ -848,7 +842,6 @@ Module ModuleGame
                                     GamePressCol = -1
                                     GamePressDir = 3
                             End Select
-                            GameMove2x = True
                         End If
                         If GameCurShiftDir = 4 Then
                             GameCurShiftDir = 1
@@ -936,14 +929,14 @@ Module ModuleGame
             ' GameCurRow and GameCurCol.
             If GameMove = True Then
                 GameCurLevelData(1, GameCurRow, GameCurCol) = 0
-                If GameCrate2x = False Then
+                If GameCreatureAhead = False Then
                     GameCurLevelData(1, GameCurRow + GameTimerRow, GameCurCol + GameTimerCol) = GameTimerDir
                 End If
-                If GameCrate2x = True Then
+                If GameCreatureAhead = True Then
                     GameCurLevelData(0, GameCurRow + GameTimerRow, GameCurCol + GameTimerCol) = 37
                 End If
                 GameReloadScreen(True, 0)
-                If GameCrate2x = True Then
+                If GameCreatureAhead = True Then
                     GameAction = 5
                 End If
                 ' With no move limit, GameCurMove stays 0. The limit is handled before GameAction
@@ -1115,7 +1108,6 @@ Module ModuleGame
                                         GamePressCol = -1
                                         GamePressDir = 3
                                 End Select
-                                GameMove2x = True
                             End If
                             If GameCurShiftDir = 4 Then
                                 GameCurShiftDir = 1
@@ -1533,13 +1525,10 @@ Module ModuleGame
             Return 1
         End Try
 
-        Dim GameSessionMagic As String = ""
-
         Try
-            If (BitConverter.ToString(GameSessionData, 0, 7) <> "72-65-6D-61-7A-65-64") Then
+            If (BitConverter.ToString(GameSessionData, 0, 7) <> ID) Then
                 Return 2
             End If
-            GameSessionMagic = BitConverter.ToString(GameSessionData, 0, 7)
 
             ' Offset 7 holds the saved level number, which becomes GameCurLevel.
             Dim GameReadBytePos As Integer = 7
@@ -1659,7 +1648,7 @@ Module ModuleGame
             Dim GameCounterSub As Integer = 0
 
             Dim GameLevelHeadersSize(1) As Integer
-            Dim GameLevelHeadersCount As Integer = 0
+            Dim GameMovableCount As Integer = 0
 
             ' Len of an Integer is its storage size, 4, so both entries are 4 whatever the limits
             ' are.
@@ -1670,7 +1659,7 @@ Module ModuleGame
             For GameCounter = 0 To Sqrt(GameLevelsetSize) - 1
                 For GameCounterSub = 0 To Sqrt(GameLevelsetSize) - 1
                     If GameCurMovable(GameCounter, GameCounterSub) <> 0 Then
-                        GameLevelHeadersCount = GameLevelHeadersCount + 1
+                        GameMovableCount = GameMovableCount + 1
                     End If
                 Next
             Next
@@ -1679,7 +1668,7 @@ Module ModuleGame
             ' signature, 4 level, 2S cells, 4 header count, 12 each for time and moves, 8 + 12n
             ' for the direction header, 40 for the items header and 12 for the count header. For
             ' S = 400 and n = 3, that is 935 bytes, with top index 934.
-            Dim GameSessionData(90 + (2 * GameLevelsetSize) + GameLevelHeadersSize(0) + GameLevelHeadersSize(1) + (GameLevelHeadersCount * 12)) As Byte
+            Dim GameSessionData(90 + (2 * GameLevelsetSize) + GameLevelHeadersSize(0) + GameLevelHeadersSize(1) + (GameMovableCount * 12)) As Byte
 
             ' Seven fixed signature bytes come first.
             GameSessionData(0) = 114
@@ -1769,7 +1758,7 @@ Module ModuleGame
             GameSessionData(GamePos + 3) = 0
             GamePos = GamePos + 4
 
-            Dim GameByteBufferSize As Byte() = BitConverter.GetBytes(GameLevelHeadersCount * 12)
+            Dim GameByteBufferSize As Byte() = BitConverter.GetBytes(GameMovableCount * 12)
 
             GameSessionData(GamePos) = GameByteBufferSize(0)
             GameSessionData(GamePos + 1) = GameByteBufferSize(1)
