@@ -2,7 +2,7 @@ Public Class FormEdit
 #Region "FormMain"
     Private Sub FormEdit_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If EditLevelsetSaved = False Then
-            Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save Levelset")
+            Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Save Levelset")
                 Case MsgBoxResult.Yes
                     If Not EditCurLevelset = Nothing Then
                         If EditSaveLevelset(EditCurLevelset) = 1 Then
@@ -176,7 +176,7 @@ Public Class FormEdit
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         If EditLevelsetSaved = False Then
-            Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.OkCancel + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.Question, "Save Levelset")
+            Select Case MsgBox("Would you like to save the current levelset?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.Question, "Save Levelset")
                 Case MsgBoxResult.Yes
                     If Not EditCurLevelset = Nothing Then
                         If EditSaveLevelset(EditCurLevelset) = 1 Then
@@ -249,7 +249,7 @@ Public Class FormEdit
             If ListBoxLevels.Items.Count() = 1 Then
                 MsgBox("Remazed cannot remove this level because it is the only level in this levelset.", MsgBoxStyle.Critical, "Removal Error")
             Else
-                If MsgBox("Are you sure you want to remove this level?", MsgBoxStyle.Critical + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Removal Confirmation") = MsgBoxResult.Yes Then
+                If MsgBox("Are you sure you want to remove this level?", MsgBoxStyle.YesNo + MsgBoxStyle.Exclamation, "Removal Confirmation") = MsgBoxResult.Yes Then
                     EditSaveCurLevel()
                     For intCounterLevels = ListBoxLevels.SelectedIndex + 1 To EditLevelsetCountLevel - 1
                         For intCounterX = 0 To EditLevelsetSize - 1

@@ -6,9 +6,9 @@ Public Class FormEditLevelCreatures
         Dim LNumber2 As String
         Dim LCount As Integer
         Dim LCount2 As Integer
-        Dim LCount3 As Integer
-        Dim LLetter As Integer
-        Dim LLetter2 As Integer
+        Dim LDirection As Integer
+        Dim LRow As Integer
+        Dim LCol As Integer
         Dim LBox As String
         If ListBoxCreatures.Items.Count = 0 OrElse ListBoxCreatures.SelectedItem Is Nothing Then
             Exit Sub
@@ -18,10 +18,10 @@ Public Class FormEditLevelCreatures
         LNumber2 = ""
         LCount = 0
         LChar = ""
-        LLetter = 0
-        LLetter2 = 0
+        LRow = 0
+        LCol = 0
         LCount2 = 0
-        LCount3 = 0
+        LDirection = 0
 
         ' Items read as "x,y;..." text; this loop collects x and leaves LCount on the comma, so
         ' the next loop starts just past it.
@@ -31,14 +31,14 @@ Public Class FormEditLevelCreatures
             LNumber = LNumber & LChar
         Next
         ' CInt throws when the text isn't a number, such as an item with no comma.
-        LLetter = CInt(LNumber)
+        LRow = CInt(LNumber)
 
         For LCount2 = LCount + 1 To Len(ListBoxCreatures.SelectedItem)
             LChar = Mid(ListBoxCreatures.SelectedItem, LCount2, 1)
             If LChar = ";" Then Exit For
             LNumber2 = LNumber2 & LChar
         Next
-        LLetter2 = CInt(LNumber2)
+        LCol = CInt(LNumber2)
 
 Box:
         LBox = InputBox("Enter the starting direction for the creature (U, D, L, R).", "Creature Direction", "", -1, -1)
@@ -47,19 +47,19 @@ Box:
         If LBox = "" Then
         ElseIf LBox = "L" Then
             ' Direction codes: R=1, L=2, U=3, D=4.
-            LCount3 = 2
+            LDirection = 2
         ElseIf LBox = "R" Then
-            LCount3 = 1
+            LDirection = 1
         ElseIf LBox = "U" Then
-            LCount3 = 3
+            LDirection = 3
         ElseIf LBox = "D" Then
-            LCount3 = 4
+            LDirection = 4
         Else
             MsgBox("Enter a valid starting direction.", MsgBoxStyle.Critical, "Invalid Direction")
             GoTo Box
         End If
 
-        EditTempMovable(LLetter, LLetter2) = LCount3
+        EditTempMovable(LRow, LCol) = LDirection
     End Sub
 
     Private Sub ListBoxCreatures_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBoxCreatures.SelectedIndexChanged
