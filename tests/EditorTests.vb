@@ -20,7 +20,7 @@ Public Class EditorTests
         EditNewLevelset()
     End Sub
 
-    ' Job 15: File > New... asks the side again outside 20 to 100, then makes a one-level levelset.
+    ' File > New... asks the side again outside 20 to 100, then makes a one-level levelset.
     <Fact>
     Public Sub NewAsksAgainOutsideTheRangeThenMakesOneLevel()
         TestUi.Run(Sub()
@@ -37,7 +37,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Jobs 16 to 18: tiles drawn with the palette and the mouse, over a view scrolled to the far
+    ' Tiles drawn with the palette and the mouse, over a view scrolled to the far
     ' edge, are saved in the format the game loads and reopen unchanged.
     <Fact>
     Public Sub DrawnLevelsetLoadsInTheGameAndReopensUnchanged()
@@ -100,7 +100,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 16's error paths: a missing file gives 1; a wrong signature or a short file gives 2.
+    ' Opening a levelset: a missing file gives 1; a wrong signature or a short file gives 2.
     <Fact>
     Public Sub OpenRejectsMissingWrongAndShortFiles()
         TestUi.Run(Sub()
@@ -115,7 +115,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 19: Add, Up, Down and Remove keep each level's cells with its title; Remove refuses the
+    ' Add, Up, Down and Remove keep each level's cells with its title; Remove refuses the
     ' only level, Up the first and Down the last; a double-click switches level.
     <Fact>
     Public Sub LevelsListMovesLevelsWithTheirCells()
@@ -176,7 +176,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 20: the Title, Hint, Time and Moves boxes change the selected level when they lose focus.
+    ' The Title, Hint, Time and Moves boxes change the selected level when they lose focus.
     <Fact>
     Public Sub BoxesChangeTheSelectedLevel()
         TestUi.Run(Sub()
@@ -198,7 +198,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 21: the Creatures dialog lists the level's creatures; a double-click asks until the
+    ' The Creatures dialog lists the level's creatures; a double-click asks until the
     ' direction is U, D, L or R; OK keeps it and Cancel drops it.
     <Fact>
     Public Sub CreaturesDialogSetsStartDirections()
@@ -228,7 +228,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 22: Playtest > Current Level saves the levelset and opens the game on the editor's level.
+    ' Playtest > Current Level saves the levelset and opens the game on the editor's level.
     <Fact>
     Public Sub PlaytestSavesAndOpensTheGameOnTheCurrentLevel()
         TestUi.Run(Sub()
@@ -255,7 +255,7 @@ Public Class EditorTests
                    End Sub)
     End Sub
 
-    ' Job 23: closing the editor with unsaved changes asks to save; Cancel, or a save that fails,
+    ' Closing the editor with unsaved changes asks to save; Cancel, or a save that fails,
     ' keeps it open.
     <Fact>
     Public Sub ClosingAsksToSaveAndCancelKeepsTheEditor()

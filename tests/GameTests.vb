@@ -24,7 +24,7 @@ Public Class GameTests
         Assert.Equal((Row, Col), (GameCurRow, GameCurCol))
     End Sub
 
-    ' Job 3: an arrow key steps the player; a held key's repeats are dropped and TimerMoveAlt
+    ' An arrow key steps the player; a held key's repeats are dropped and TimerMoveAlt
     ' repeats the step until the key is released.
     <Fact>
     Public Sub ArrowKeysMoveThePlayerAndAHeldKeyRepeats()
@@ -121,7 +121,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 4: the clock drops once every ten ticks, and at zero the level restarts.
+    ' The clock drops once every ten ticks, and at zero the level restarts.
     <Fact>
     Public Sub ClockDropsEveryTenTicksAndRestartsAtZero()
         TestUi.Run(Sub()
@@ -184,7 +184,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 5: a hole, magma, water or a creature restarts the level from its stored data, each with
+    ' A hole, magma, water or a creature restarts the level from its stored data, each with
     ' its message.
     <Fact>
     Public Sub HazardsRestartTheLevelWithTheirMessage()
@@ -216,7 +216,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 6: the exit scores level * 10 + (time + moves left) * 5, keeps the best score by levelset
+    ' The exit scores level * 10 + (time + moves left) * 5, keeps the best score by levelset
     ' file and level title, and offers Next Level, or Exit on the last level, and Load Levelset...;
     ' both buttons leave the game window enabled.
     <Fact>
@@ -265,7 +265,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 7: Game > Scores... says when there are none, else lists the levelsets and, for the one
+    ' Game > Scores... says when there are none, else lists the levelsets and, for the one
     ' selected, each level's score.
     <Fact>
     Public Sub ScoresListLevelsetsThenTheirLevels()
@@ -294,7 +294,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Jobs 8 and 9: a saved session loads back its level, cells, time, moves, directions, items
+    ' A saved session loads back its level, cells, time, moves, directions, items
     ' and count, from another level; a missing file gives 1 and a wrong signature 2.
     <Fact>
     Public Sub SavedSessionLoadsBack()
@@ -326,7 +326,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 10: Restart, Previous, Next and Go To change the level; Go To asks again on a bad number.
+    ' Restart, Previous, Next and Go To change the level; Go To asks again on a bad number.
     <Fact>
     Public Sub LevelMenuRestartsAndChangesLevel()
         TestUi.Run(Sub()
@@ -349,7 +349,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 10: Pause stops TimerMoveMain, and a user pause survives losing and regaining focus.
+    ' Pause stops TimerMoveMain, and a user pause survives losing and regaining focus.
     <Fact>
     Public Sub PauseStopsTheTimerAndSurvivesFocusChanges()
         TestUi.Run(Sub()
@@ -369,7 +369,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 12: Help > About... shows the box, whose License file lies beside the program; License and
+    ' Help > About... shows the box, whose License file lies beside the program; License and
     ' Website each show their own message when nothing here can open them.
     <Fact>
     Public Sub AboutShowsTheBoxAndItsMessages()
@@ -386,7 +386,7 @@ Public Class GameTests
                    End Sub)
     End Sub
 
-    ' Job 13: Edit > Current Level opens the editor on the game's levelset and level, leaving the
+    ' Edit > Current Level opens the editor on the game's levelset and level, leaving the
     ' game's state alone; a levelset that is gone gives the open message.
     <Fact>
     Public Sub EditMenuOpensTheEditorOnTheCurrentLevel()

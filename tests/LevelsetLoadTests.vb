@@ -1,5 +1,5 @@
 Public Class LevelsetLoadTests
-    ' Job 2: Game > Load Levelset... shows level 1, or gives code 1 or 2 for its messages.
+    ' Game > Load Levelset... shows level 1, or gives code 1 or 2 for its messages.
     <Fact>
     Public Sub GameLoadLevelsetShowsLevelOneOrGivesItsErrorCode()
         TestUi.Run(Sub()

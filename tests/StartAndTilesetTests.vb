@@ -1,5 +1,5 @@
 Public Class StartAndTilesetTests
-    ' Job 1, behind the expiry check: the start's tileset fills both forms' image lists, and its
+    ' Behind the expiry check, the start's tileset fills both forms' image lists, and its
     ' buttons open the game or the editor.
     <Fact>
     Public Sub StartLoadsTheTilesetAndOpensTheGameOrTheEditor()
@@ -21,7 +21,7 @@ Public Class StartAndTilesetTests
                    End Sub)
     End Sub
 
-    ' Job 11: Options > Tilesets... loads the chosen folder; one that can't be read leaves the
+    ' Options > Tilesets... loads the chosen folder; one that can't be read leaves the
     ' tileset in use, loaded again.
     <Fact>
     Public Sub TilesetsDialogLoadsTheChosenTilesetOrKeepsTheOneInUse()
