@@ -104,8 +104,8 @@ Public Class FormGame
             'Move the guy
             GameMoveGuy(GamePressRow, GamePressCol, GamePressDir, False)
 
-            'Start the timer for alternate movement
-            TimerMoveAlt.Start()
+            'Start the timer for alternate movement, unless the move's dialog paused the game and took the key's release
+            If GameKeyPressed = True Then TimerMoveAlt.Start()
 
             'If the game is forcing movement
         ElseIf GameForceRow <> 0 Or GameForceCol <> 0 Or GameForceDir <> 0 Then

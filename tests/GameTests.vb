@@ -202,7 +202,8 @@ Public Class GameTests
     End Sub
 
     ' A hazard's message takes the key's release; the pause of a dialog that takes the focus then
-    ' drops the press, and the next arrow key moves the player.
+    ' drops the press, and the next arrow key moves the player. A move that ends in Level
+    ' Completed leaves the repeat timer stopped, so the tap after Next Level is one step.
     <Fact>
     Public Sub ArrowKeysMoveAfterAHazardAndADialog()
         TestUi.Run(Sub()
@@ -213,6 +214,16 @@ Public Class GameTests
                        TestUi.Raise(Forms.FormGame, "OnGotFocus", EventArgs.Empty)
                        Press(Keys.Down)
                        AssertPlayerAt(6, 5)
+
+                       Dim Path As String = Load(New TestLevel().Put(0, 5, 6, 3), New TestLevel())
+                       Try
+                           TestUi.Answer(TestUi.Reply("Next Level"))
+                           TestUi.Raise(Forms.FormGame, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                           Assert.Equal(2, GameCurLevel)
+                           Assert.False(Forms.FormGame.TimerMoveAlt.Enabled)
+                       Finally
+                           Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\minedex\Remazed\Scores\" & IO.Path.GetFileName(Path), False)
+                       End Try
                    End Sub)
     End Sub
 
